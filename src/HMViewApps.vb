@@ -122,10 +122,10 @@ Public Class HMViewApps
             .Columns("apptime").HeaderText = "App-Time"
             .Columns("userid").HeaderText = "Book-By"
             .Columns("bdate").HeaderText = "Book-Date"
-            .Columns("FUORI").HeaderText = "FUORI"
+            .Columns("fuori").HeaderText = "FUORI"
             .Columns("drname").HeaderText = "Consultant Name"
-            .Columns("Reminder").HeaderText = "Reminder"
-            .Columns("Remarks").HeaderText = "Remarks"
+            .Columns("reminder").HeaderText = "Reminder"
+            .Columns("remarks").HeaderText = "Remarks"
 
             ' These columns exist only to order the rows and are hidden from the grid.
             .Columns("napptimeampm").Visible = False
@@ -142,10 +142,10 @@ Public Class HMViewApps
             .Columns("apptime").Width = 60
             .Columns("userid").Width = 60
             .Columns("bdate").Width = 70
-            .Columns("FUORI").Width = 50
+            .Columns("fuori").Width = 50
             .Columns("drname").Width = 100
-            .Columns("Reminder").Width = 100
-            .Columns("Remarks").Width = 100
+            .Columns("reminder").Width = 100
+            .Columns("remarks").Width = 100
         End With
 
         On Error Resume Next
@@ -235,9 +235,9 @@ Public Class HMViewApps
         body.Append("</head>")
         body.Append("<body>")
         body.Append("<h3>" & HtmlText(DLLModule.sCompName) & "</h3>")
-        ' The heading reads the pickers at preview time. The grid holds the range from the last
-        ' Show, so changing the pickers without pressing Show makes the two differ.
-        body.Append("<h3>Appointment Register : " & Format(datefm.Value, DLLModule.sDtQuery) & " - " & Format(dateto.Value, DLLModule.sDtQuery) & "</h3>")
+        ' The heading names the range that the last Show saved, which is the range of the grid's
+        ' rows even when the pickers have changed since.
+        body.Append("<h3>Appointment Register : " & Format(DLLModule.mdatefm, DLLModule.sDtQuery) & " - " & Format(DLLModule.mdateto, DLLModule.sDtQuery) & "</h3>")
         body.Append("<br />")
 
         mHdr1 = ""
