@@ -20,7 +20,6 @@ Public Module DBFunctions
         With dtResult.Columns.Add("rowid", GetType(Integer))
             .AutoIncrement = True
             .AutoIncrementSeed = 1
-            .AutoIncrementStep = 1
         End With
         Using cn As New MySqlConnection(sCompStr), da As New MySqlDataAdapter(sQuery, cn)
             da.Fill(dtResult)
