@@ -66,9 +66,7 @@ Friend Module FormHost
                                                       steps(nStep - 1)()
                                                   Catch ex As Exception
                                                       failure = ex
-                                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                                          f.Close()
-                                                      Next
+                                                      CloseOthers(Nothing)
                                                   End Try
                                               End If
                                           End Sub
@@ -81,7 +79,7 @@ Friend Module FormHost
         If failure IsNot Nothing Then Throw New Exception("A step failed", failure)
     End Sub
 
-    ''' <summary>Closes the windows that the form opened, and names their types.</summary>
+    ''' <summary>Closes the open windows but frm (all of them for Nothing), and names their types.</summary>
     Friend Function CloseOthers(ByVal frm As HMViewApps) As String
         Dim sNames As String = ""
 
