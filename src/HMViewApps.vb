@@ -185,11 +185,12 @@ Public Class HMViewApps
 
         Me.Cursor = Cursors.Default
         ' The register is handed over as HTML text and shown modally. This method returns only
-        ' after the preview window closes.
+        ' after the preview window closes, and then disposes it.
         MyQueryDisplay = New ShowHTMLRpt
         With MyQueryDisplay
             .WebBrowser1.DocumentText = mHTMLTable
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     Private Sub GLTranlist_Disposed(sender As Object, e As System.EventArgs) Handles MyBase.Disposed

@@ -109,6 +109,7 @@ Public Class HMViewAppsTests
         Appointment(17, Day1.AddDays(2), 2, "Dr. <Adam> & Co", 12)
         Dim frm As HMViewApps = OpenForm()
         Dim sHtml As String = "", sOpened As String = ""
+        Dim preview As Form = Nothing
 
         RunForm(frm, Sub()
                          ShowRange(frm, Day1, Day1.AddDays(2))
@@ -117,9 +118,13 @@ Public Class HMViewAppsTests
                          sHtml = RegisterHtml(frm)
                          frm.cmdPrvw.PerformClick()
                      End Sub,
-                     Sub() sOpened = CloseOthers(frm))
+                     Sub()
+                         preview = Application.OpenForms("ShowHTMLRpt")
+                         sOpened = CloseOthers(frm)
+                     End Sub)
 
         Assert.Equal("ShowHTMLRpt ", sOpened)
+        Assert.True(preview.IsDisposed)
         Assert.Contains("Appointment Register : 2026-03-01 - 2026-03-03", sHtml)
         Assert.DoesNotContain("<Adam>", sHtml)
         Dim nAdam As Integer = sHtml.IndexOf("<h3>Dr. &lt;Adam&gt; &amp; Co</h3>")
