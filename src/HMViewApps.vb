@@ -350,9 +350,8 @@ Public Class HMViewApps
                 If Len(Trim(DataGridView1.Rows(sn).Cells("appdate").Value)) <= 0 Then
                     body.Append("&nbsp")
                 Else
-                    ' Only the first 10 characters of the value's text form are printed, to drop
-                    ' the time part.
-                    body.Append(HtmlText(Strings.Left(DataGridView1.Rows(sn).Cells("appdate").Value, 10)))
+                    ' Only the date part is printed, in the culture's short form.
+                    body.Append(HtmlText(FormatDateTime(DataGridView1.Rows(sn).Cells("appdate").Value, DateFormat.ShortDate)))
                 End If
             End If
             body.Append("</td>")
@@ -388,8 +387,8 @@ Public Class HMViewApps
                 If Len(Trim(DataGridView1.Rows(sn).Cells("bdate").Value)) <= 0 Then
                     body.Append("&nbsp")
                 Else
-                    ' Same 10-character cut as the appointment date.
-                    body.Append(HtmlText(Strings.Left(DataGridView1.Rows(sn).Cells("bdate").Value, 10)))
+                    ' Same date part as the appointment date.
+                    body.Append(HtmlText(FormatDateTime(DataGridView1.Rows(sn).Cells("bdate").Value, DateFormat.ShortDate)))
                 End If
             End If
             body.Append("</td>")
