@@ -39,7 +39,7 @@ Public Class HMViewApps
         End Select
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
-    Private Sub GLTranlist_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub HMViewApps_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Dim sAccessTmp As String
 
         ' Load runs its body only once per instance. Any later Load does nothing.
@@ -193,7 +193,7 @@ Public Class HMViewApps
             .Dispose()
         End With
     End Sub
-    Private Sub GLTranlist_Disposed(sender As Object, e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub HMViewApps_Disposed(sender As Object, e As System.EventArgs) Handles MyBase.Disposed
         Me.Cursor = Cursors.Default
     End Sub
     Private Sub cmdClose_Click(sender As Object, e As System.EventArgs) Handles cmdExt.Click
