@@ -40,7 +40,7 @@ Partial Class HMViewApps
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.treceiptamnt = New System.Windows.Forms.TextBox()
+        Me.tpatientcount = New System.Windows.Forms.TextBox()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -201,7 +201,7 @@ Partial Class HMViewApps
         Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Panel1.Controls.Add(Me.Label6)
-        Me.Panel1.Controls.Add(Me.treceiptamnt)
+        Me.Panel1.Controls.Add(Me.tpatientcount)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 778)
         Me.Panel1.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
@@ -220,20 +220,20 @@ Partial Class HMViewApps
         Me.Label6.TabIndex = 297
         Me.Label6.Text = "Total Patients :"
         '
-        'treceiptamnt
+        'tpatientcount
         '
-        Me.treceiptamnt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
-        Me.treceiptamnt.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
-        Me.treceiptamnt.BackColor = System.Drawing.Color.White
-        Me.treceiptamnt.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.treceiptamnt.Location = New System.Drawing.Point(1220, 6)
-        Me.treceiptamnt.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.treceiptamnt.MaxLength = 0
-        Me.treceiptamnt.Name = "treceiptamnt"
-        Me.treceiptamnt.ReadOnly = True
-        Me.treceiptamnt.Size = New System.Drawing.Size(165, 30)
-        Me.treceiptamnt.TabIndex = 295
-        Me.treceiptamnt.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.tpatientcount.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
+        Me.tpatientcount.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
+        Me.tpatientcount.BackColor = System.Drawing.Color.White
+        Me.tpatientcount.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tpatientcount.Location = New System.Drawing.Point(1220, 6)
+        Me.tpatientcount.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.tpatientcount.MaxLength = 0
+        Me.tpatientcount.Name = "tpatientcount"
+        Me.tpatientcount.ReadOnly = True
+        Me.tpatientcount.Size = New System.Drawing.Size(165, 30)
+        Me.tpatientcount.TabIndex = 295
+        Me.tpatientcount.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Panel2
         '
@@ -305,7 +305,7 @@ Partial Class HMViewApps
     Friend WithEvents PanelAcct As System.Windows.Forms.Panel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents treceiptamnt As System.Windows.Forms.TextBox
+    Friend WithEvents tpatientcount As System.Windows.Forms.TextBox
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
     Friend WithEvents drname As System.Windows.Forms.ComboBox

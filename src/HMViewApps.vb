@@ -152,7 +152,7 @@ Public Class HMViewApps
         ' The count runs over every row (empty filter). DataTable column names are matched without
         ' regard to case, so "MRNo" finds mrno. If Compute fails, the box keeps its previous
         ' value.
-        treceiptamnt.Text = dtTable.Compute("count(MRNo)", "")
+        tpatientcount.Text = dtTable.Compute("count(MRNo)", "")
         On Error GoTo 0
     End Sub
     Private Sub cmdPrvw_Click(sender As Object, e As System.EventArgs) Handles cmdPrvw.Click

@@ -80,7 +80,7 @@ Public Class HMViewAppsTests
         Assert.Equal("13,12,11", sIds)
         Assert.Equal("1,2,3", sNos)
         Assert.Equal("S.No.", sHeader)
-        Assert.Equal("3", frm.treceiptamnt.Text)
+        Assert.Equal("3", frm.tpatientcount.Text)
         Assert.Equal(Day1, DLLModule.mdatefm)
     End Sub
 
@@ -147,7 +147,7 @@ Public Class HMViewAppsTests
                      End Sub,
                      Sub() sOpened = CloseOthers(frm))
 
-        Assert.Equal("0", frm.treceiptamnt.Text)
+        Assert.Equal("0", frm.tpatientcount.Text)
         Assert.DoesNotContain("ShowHTMLRpt", sOpened)
         Assert.Contains("MessageBox", sOpened)
     End Sub
