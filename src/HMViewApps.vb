@@ -218,7 +218,7 @@ Public Class HMViewApps
     Private Function ConvertToHtmlFile() As String
         Dim mRes As String
         Dim body As StringBuilder
-        Dim sPrvDt As String
+        Dim sPrvDrName As String
         Dim mHdr1 As String
         Dim mHdr As String
 
@@ -270,7 +270,7 @@ Public Class HMViewApps
         body.Append("</tr>")
         ' The seed "." differs from any real name, so the first doctor always gets a heading. A
         ' doctor whose name trims to "." would get none.
-        sPrvDt = "."
+        sPrvDrName = "."
 
         For sn As Integer = 0 To DataGridView1.Rows.Count - 1
             ' Rows with no doctor name are left out of the register entirely. The printed rows can
@@ -278,15 +278,15 @@ Public Class HMViewApps
             If IsDBNull(DataGridView1.Rows(sn).Cells("drname").Value) Then Continue For
             ' Names are compared after trimming, so names that differ only by outer spaces share
             ' one heading.
-            If Trim(DataGridView1.Rows(sn).Cells("drname").Value) <> sPrvDt Then
-                sPrvDt = Trim(DataGridView1.Rows(sn).Cells("drname").Value)
+            If Trim(DataGridView1.Rows(sn).Cells("drname").Value) <> sPrvDrName Then
+                sPrvDrName = Trim(DataGridView1.Rows(sn).Cells("drname").Value)
 
                 body.Append("<tr align='left' valign='top'>")
                 body.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
                 body.Append("&nbsp")
                 body.Append("</td>")
                 body.Append("<td colspan='10' align='left' valign='top' style='border: solid 1px black;'>")
-                body.Append("<h3>" & HtmlText(sPrvDt) & "</h3>")
+                body.Append("<h3>" & HtmlText(sPrvDrName) & "</h3>")
                 body.Append("</td>")
                 body.Append("</tr>")
             End If
