@@ -21,7 +21,7 @@ Public Class HMViewApps
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
         Select Case msg.WParam.ToInt32()
             Case Keys.Enter
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.ToUpper
 
                     Case "TextBox".ToUpper
                         SendKeys.Send("{tab}")
@@ -179,8 +179,6 @@ Public Class HMViewApps
         End If
         Me.Cursor = Cursors.Default
 
-        mHTMLTable = ""
-
         mHTMLTable = ConvertToHtmlFile()
 
         Me.Cursor = Cursors.Default
@@ -216,13 +214,9 @@ Public Class HMViewApps
     End Function
 
     Private Function ConvertToHtmlFile() As String
-        Dim mRes As String
         Dim body As StringBuilder
         Dim sPrvDrName As String
-        Dim mHdr1 As String
-        Dim mHdr As String
 
-        mRes = ""
         body = New StringBuilder
         body.Append("<html xmlns='http://www.w3.org/1999/xhtml'>")
         body.Append("<head>")
@@ -240,15 +234,6 @@ Public Class HMViewApps
         ' rows even when the pickers have changed since.
         body.Append("<h3>Appointment Register : " & Format(DLLModule.mdatefm, DLLModule.sDtQuery) & " - " & Format(DLLModule.mdateto, DLLModule.sDtQuery) & "</h3>")
         body.Append("<br />")
-
-        mHdr1 = ""
-        mHdr1 = "ROWID,APPID,PATIENTNAME,MRNO,CELL,PHONE,APPDATE,APPTIME,USERID,BDATE,FUORI,DRNAME,REMINDER,REMARKS"
-        mHdr = ""
-        mHdr = "ROWID,"
-        mHdr = mHdr & "APPID,MRNO"
-
-        mHdr1 = UCase(mHdr1)
-        mHdr = UCase(mHdr)
 
         body.Append("<p class='ex1'>")
         body.Append("<table border='1px' cellpadding='5' cellspacing='0' ")
@@ -449,7 +434,6 @@ Public Class HMViewApps
 
         body.Append("</body>")
         body.Append("</html>")
-        mRes = body.ToString()
-        Return mRes
+        Return body.ToString()
     End Function
 End Class
