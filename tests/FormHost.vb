@@ -41,7 +41,7 @@ Friend Module FormHost
     End Function
 
     ''' <summary>
-    ''' Runs the form's message loop and does the steps one a timer tick; the form closes after
+    ''' Runs the form's message loop and does the steps one per timer tick; the form closes after
     ''' the last. Each step's tick starts the next one's timer first, so that a step that opens a
     ''' modal window leaves the next step to run in that window's loop. An exception in a step
     ''' closes the windows and is thrown again here.
